@@ -24,7 +24,7 @@ Public Class Form1
             ' Today has no time part, so the general format gives the short date only. "/" becomes
             ' "-" because a folder name cannot hold "/". The path is rebuilt on every refresh, so
             ' it follows the date change at midnight.
-            checkpath = RootFolder.Text + "\" + FormatDateTime(Today, DateFormat.GeneralDate).Replace("/", "-")
+            checkpath = RootFolder.Text + DirectorySeparatorChar + FormatDateTime(Today, DateFormat.GeneralDate).Replace("/", "-")
         Else
             checkpath = RootFolder.Text
         End If
@@ -72,7 +72,7 @@ Public Class Form1
                     ' List entries hold names without the folder, so the same prefix is stripped
                     ' here. Setting the selection raises SelectedIndexChanged, which loads the
                     ' picture again. The list is sorted by name, not by date.
-                    FileList.SelectedItem = most_new_item.Replace(checkpath + "\", "")
+                    FileList.SelectedItem = most_new_item.Replace(checkpath + DirectorySeparatorChar, "")
                 Else
                     PictureBox1.Image = Nothing
                     表示中の写真を削除DToolStripMenuItem.Enabled = False
@@ -104,6 +104,9 @@ Public Class Form1
         ' loaded.
         exif(fname)
 
+        ' The box is disabled while no folder is shown; enabled, it takes the double click and the
+        ' context menu.
+        PictureBox1.Enabled = True
         表示中の写真を削除DToolStripMenuItem.Enabled = True
 
     End Sub
@@ -173,7 +176,7 @@ Public Class Form1
 
     '選択ファイルが変更されたら画像も変更
     Private Sub FileList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FileList.SelectedIndexChanged
-        change_picture(checkpath + "\" & FileList.SelectedItem)
+        change_picture(checkpath + DirectorySeparatorChar & FileList.SelectedItem)
         表示中の写真を削除DToolStripMenuItem.Enabled = True
     End Sub
 
@@ -200,8 +203,8 @@ Public Class Form1
     End Sub
 
     Private Sub RootFolder_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RootFolder.TextChanged
-        ' Paths are built by appending "\", so a trailing one is removed. Setting Text raises this
-        ' handler again until none remain.
+        ' Paths are built by appending the separator, "\" on Windows, so a trailing "\" is removed.
+        ' Setting Text raises this handler again until none remain.
         If RootFolder.Text.EndsWith("\") Then
             RootFolder.Text = RootFolder.Text.Remove(RootFolder.Text.Length - 1, 1)
             My.Settings.RootFolder = RootFolder.Text
@@ -364,7 +367,7 @@ Public Class Form1
 
         If My.Settings.DeleteConfirm Then
             If MessageBox.Show("この写真を削除してよろしいですか？", "削除確認", MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
-                System.IO.File.Delete(checkpath + "\" & FileList.SelectedItem)
+                System.IO.File.Delete(checkpath + DirectorySeparatorChar & FileList.SelectedItem)
                 ' Deleting lowers the count, so the refresh rebuilds the list and shows the newest
                 ' remaining file.
                 updatelist()
@@ -372,7 +375,7 @@ Public Class Form1
         Else
             PictureBox1.Image.Dispose()
             PictureBox1.Image = Nothing
-            System.IO.File.Delete(checkpath + "\" & FileList.SelectedItem)
+            System.IO.File.Delete(checkpath + DirectorySeparatorChar & FileList.SelectedItem)
             updatelist()
         End If
 
