@@ -18,6 +18,7 @@ Public Class Form1
     End Sub
 
     Public Sub updatelist()
+        Dim lastpath As String = checkpath
 
         '日付サブフォルダにチェックが入っていればその部分を追加したパスをセット
         If CheckBox1.Checked Then
@@ -28,6 +29,10 @@ Public Class Form1
         Else
             checkpath = RootFolder.Text
         End If
+
+        ' Another folder is listed afresh even if it holds as many JPG files; -1 differs from
+        ' any count, an empty folder's too.
+        If checkpath <> lastpath Then filenum = -1
 
         checkfile()
     End Sub
@@ -94,11 +99,27 @@ Public Class Form1
     End Sub
 
     Public Sub change_picture(ByVal fname As String)
-        PictureBox1.Image = System.Drawing.Image.FromFile(fname)
-        Dim fs As New System.IO.FileStream( _
-            fname, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        PictureBox1.Image = System.Drawing.Image.FromStream(fs)
-        fs.Close()
+        ' The shown image is released before the next one is loaded, so no file stays locked and
+        ' no GDI handles pile up.
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+        Dim fs As System.IO.FileStream = Nothing
+        Try
+            PictureBox1.Image = System.Drawing.Image.FromFile(fname)
+            PictureBox1.Image.Dispose()
+            fs = New System.IO.FileStream( _
+                fname, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            ' GDI+ reads an image from its stream for as long as the image lives, so the shown
+            ' image is a copy that does not need the stream closed below.
+            Using loaded As Image = System.Drawing.Image.FromStream(fs)
+                PictureBox1.Image = New Bitmap(loaded)
+            End Using
+        Catch ex As Exception
+            ' A JPG still being written, or broken, cannot be decoded; nothing is shown for it.
+            PictureBox1.Image = Nothing
+            Exit Sub
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+        End Try
 
         ' exif rotates the image already set in the picture box, so it must run after the image is
         ' loaded.
@@ -254,6 +275,12 @@ Public Class Form1
             End Select
         Next
 
+        ' South and west are negative.
+        If latstr = "S" Then latlon = -latlon
+        If longstr = "W" Then longlon = -longlon
+        ' The size is read after any turn; a photo without an orientation tag is shown as it is.
+        PicSize.Text = "画像サイズ: " + PictureBox1.Image.Width.ToString + " x " + PictureBox1.Image.Height.ToString
+
         ' A latitude of exactly 0 is taken as no GPS data.
         If latlon <> 0 Then
             longilati.Text = "緯度:" + Format(latlon, "##.00000") + ", 経度:" + Format(longlon, "###.00000")
@@ -364,6 +391,8 @@ Public Class Form1
     End Sub
 
     Public Sub delete_file()
+        ' In an empty folder no file is chosen, and nothing is deleted.
+        If FileList.SelectedItem Is Nothing Then Exit Sub
 
         If My.Settings.DeleteConfirm Then
             If MessageBox.Show("この写真を削除してよろしいですか？", "削除確認", MessageBoxButtons.OKCancel) = Windows.Forms.DialogResult.OK Then
@@ -373,7 +402,7 @@ Public Class Form1
                 updatelist()
             End If
         Else
-            PictureBox1.Image.Dispose()
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Nothing
             System.IO.File.Delete(checkpath + DirectorySeparatorChar & FileList.SelectedItem)
             updatelist()

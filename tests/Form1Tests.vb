@@ -7,7 +7,8 @@ Imports 静止画眼
 
 ' Each test drives Form1 as the program creates it (the default instance that My.Application
 ' makes the main form), shown, on a folder of its own. plain.JPG is 40 x 20 without EXIF;
-' exif.JPG is 40 x 20 with orientation 6 and GPS 35.505 N, 139.75 E, in Intel byte order.
+' exif.JPG is 40 x 20 with orientation 6 and GPS 35.505 N, 139.75 E, in Intel byte order;
+' southwest.JPG is the same at 35.505 S, 139.75 W.
 Public Class Form1Tests
     Implements IDisposable
 
@@ -101,6 +102,7 @@ Public Class Form1Tests
         form.RootFolder.Text = folder
         form.updatelist()
         Assert.Equal("a.JPG", form.FileList.SelectedItem)
+        Assert.True(form.PictureBox1.Enabled)
     End Sub
 
     <Fact>
@@ -117,6 +119,9 @@ Public Class Form1Tests
         Assert.Equal("today.JPG", form.FileList.SelectedItem)
         form.CheckBox1.Checked = False
         Assert.False(settings.UseSubFolder)
+        ' The root holds as many JPGs as today's folder, and is listed afresh.
+        form.updatelist()
+        Assert.Equal(New Object() {"root.JPG"}, form.FileList.Items.Cast(Of Object)().ToArray())
     End Sub
 
     <Fact>
@@ -136,6 +141,11 @@ Public Class Form1Tests
             Assert.Contains(trigger.Key, form.FileList.Items.Cast(Of String)())
             Assert.Equal(trigger.Key, form.FileList.SelectedItem)
         Next
+        ' A JPG still being written is listed but not shown, and the refresh goes on.
+        File.WriteAllBytes(Path.Combine(folder, "writing.JPG"), File.ReadAllBytes(Path.Combine(folder, "a.JPG")).Take(150).ToArray())
+        Raise(form.Timer1, "OnTick", EventArgs.Empty)
+        Assert.Equal("writing.JPG", form.FileList.SelectedItem)
+        Assert.Null(form.PictureBox1.Image)
     End Sub
 
     <Fact>
@@ -154,7 +164,10 @@ Public Class Form1Tests
         AddPhoto("exif.JPG", "b.JPG", 1)
         Start()
         form.updatelist()
+        Dim before As Drawing.Image = form.PictureBox1.Image
         form.FileList.SelectedItem = "a.JPG"
+        ' The image shown before is released.
+        Assert.Throws(Of ArgumentException)(Function() before.Width)
         Assert.Equal(40, form.PictureBox1.Image.Width)
         Assert.Equal(20, form.PictureBox1.Image.Height)
     End Sub
@@ -175,6 +188,9 @@ Public Class Form1Tests
         Assert.False(mapview.Visible)
         form.change_picture(Path.Combine(folder, "b.JPG"))
         Assert.True(mapview.Visible)
+        AddPhoto("southwest.JPG", "sw.JPG", 1)
+        form.change_picture(Path.Combine(folder, "sw.JPG"))
+        Assert.Equal("緯度:-35.50500, 経度:-139.75000", form.longilati.Text)
     End Sub
 
     <Fact>
