@@ -258,7 +258,6 @@ Public Class Form1
                             PictureBox1.Image.RotateFlip(System.Drawing.RotateFlipType.Rotate270FlipNone)
                     End Select
                     PictureBox1.Refresh()
-                    PicSize.Text = "画像サイズ: " + PictureBox1.Image.Width.ToString + " x " + PictureBox1.Image.Height.ToString
 
                     'GPSLatitudeRef
                 Case 1
@@ -278,7 +277,7 @@ Public Class Form1
         ' South and west are negative.
         If latstr = "S" Then latlon = -latlon
         If longstr = "W" Then longlon = -longlon
-        ' The size is read after any turn; a photo without an orientation tag is shown as it is.
+        ' The size is read after any turn, so it is set for a photo without an orientation tag too.
         PicSize.Text = "画像サイズ: " + PictureBox1.Image.Width.ToString + " x " + PictureBox1.Image.Height.ToString
 
         ' A latitude of exactly 0 is taken as no GPS data.
