@@ -234,7 +234,7 @@ Public Class Form1
 
     Public Sub exif(ByVal fname As String)
         Dim bmp As New Bitmap(fname)
-        Dim latlon, longlon As Double
+        Dim latitude, longitude As Double
         Dim latstr, longstr As String
 
         For Each pi As System.Drawing.Imaging.PropertyItem In bmp.PropertyItems
@@ -264,29 +264,29 @@ Public Class Form1
                     latstr = System.Text.Encoding.ASCII.GetString(pi.Value).Trim(vbNullChar)
                     'GPSLatitude
                 Case 2
-                    latlon = geo_byte2val(pi.Value)
+                    latitude = geo_byte2val(pi.Value)
                     'GPSLongitudeRef
                 Case 3
                     longstr = System.Text.Encoding.ASCII.GetString(pi.Value).Trim(vbNullChar)
                     'GPSLongitude
                 Case 4
-                    longlon = geo_byte2val(pi.Value)
+                    longitude = geo_byte2val(pi.Value)
             End Select
         Next
 
         ' South and west are negative.
-        If latstr = "S" Then latlon = -latlon
-        If longstr = "W" Then longlon = -longlon
+        If latstr = "S" Then latitude = -latitude
+        If longstr = "W" Then longitude = -longitude
         ' The size is read after any turn, so it is set for a photo without an orientation tag too.
         PicSize.Text = "画像サイズ: " + PictureBox1.Image.Width.ToString + " x " + PictureBox1.Image.Height.ToString
 
         ' A latitude of exactly 0 is taken as no GPS data.
-        If latlon <> 0 Then
-            longilati.Text = "緯度:" + Format(latlon, "##.00000") + ", 経度:" + Format(longlon, "###.00000")
+        If latitude <> 0 Then
+            longilati.Text = "緯度:" + Format(latitude, "##.00000") + ", 経度:" + Format(longitude, "###.00000")
             If My.Settings.UseMap Then
                 mapview.Show()
                 mapview.WebBrowser1.Visible = True
-                mapview.reload_map(latlon, longlon)
+                mapview.reload_map(latitude, longitude)
             End If
         Else
             longilati.Text = ""
